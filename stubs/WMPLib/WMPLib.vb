@@ -96,20 +96,20 @@ Public Class WindowsMediaPlayer
 
     Private Sub Leer(url As String, numero As Integer)
         Try
-            Dim uri As New Uri(url)
+            Dim destino As New Uri(url)
             If Not Informar(numero, WMPOpenState.wmposMediaLocating) Then Return
-            Dim ips As IPAddress() = Dns.GetHostAddresses(uri.DnsSafeHost)
+            Dim ips As IPAddress() = Dns.GetHostAddresses(destino.DnsSafeHost)
             Dim tcp As New TcpClient()
             If Not Informar(numero, WMPOpenState.wmposMediaConnecting, tcp) Then Return
-            tcp.Connect(ips, uri.Port)
+            tcp.Connect(ips, destino.Port)
             Dim flujo As Stream = tcp.GetStream()
-            If uri.Scheme = Uri.UriSchemeHttps Then
+            If destino.Scheme = Uri.UriSchemeHttps Then
                 Dim ssl As New SslStream(flujo)
-                ssl.AuthenticateAsClient(uri.DnsSafeHost)
+                ssl.AuthenticateAsClient(destino.DnsSafeHost)
                 flujo = ssl
             End If
-            Dim peticion As Byte() = Encoding.ASCII.GetBytes("GET " & uri.PathAndQuery & " HTTP/1.0" & vbCrLf &
-                "Host: " & uri.Authority & vbCrLf & vbCrLf)
+            Dim peticion As Byte() = Encoding.ASCII.GetBytes("GET " & destino.PathAndQuery & " HTTP/1.0" & vbCrLf &
+                "Host: " & destino.Authority & vbCrLf & vbCrLf)
             flujo.Write(peticion, 0, peticion.Length)
             ' The status line, such as "HTTP/1.0 200 OK" or "ICY 200 OK": the server answered.
             Dim partes As String() = LeerLinea(flujo).Split(" "c)
