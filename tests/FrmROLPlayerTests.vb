@@ -17,13 +17,12 @@ Public Class FrmROLPlayerTests
     Private ReadOnly archivo As String = Path.GetTempFileName()
     Private form As frmROLPlayer
 
-    Private Function Abrir(ParamArray lineas As String()) As frmROLPlayer
+    Private Sub Abrir(ParamArray lineas As String())
         File.WriteAllText(archivo, String.Join(vbCrLf, lineas))
         If form Is Nothing Then form = New frmROLPlayer()
         form.pathArchivo = archivo
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If form IsNot Nothing Then form.Dispose()
