@@ -31,9 +31,9 @@ Public Class frmROLPlayer
 
         While Not stLinea Is Nothing
             Dim Radio() As String = Split(stLinea, "!", 0, CompareMethod.Text)
-            ' The first line whose name matches wins, so duplicate names always play the first
-            ' address.
-            If Radio(0) = lbEmisoras.Text Then
+            ' The first line whose name matches and that holds an address wins, so duplicate names
+            ' always play the first address.
+            If Radio(0) = lbEmisoras.Text AndAlso UBound(Radio) > 0 Then
                 'Cargo el link de la emisora elegida
                 Label1.Text = Radio(0)
                 Label4.text = radio(1)

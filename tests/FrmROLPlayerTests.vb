@@ -73,13 +73,14 @@ Public Class FrmROLPlayerTests
 
     <Fact>
     Public Sub ListenPlaysTheFirstLineOfTheSelectedName()
-        Abrir("Uno!http://127.0.0.1:1/a", "Dos!http://127.0.0.1:1/b", "Uno!http://127.0.0.1:1/c")
+        ' The blank line, with no address, matches the empty selection's name.
+        Abrir("Uno!http://127.0.0.1:1/a", "", "Dos!http://127.0.0.1:1/b", "Uno!http://127.0.0.1:1/c")
         form.btnEscuchar.PerformClick()
         Assert.Equal("Seleccione emisora", form.Label1.Text)
         Assert.False(form.Timer2.Enabled)
         Assert.Equal("", form.wmpRadio.URL)
 
-        form.lbEmisoras.SelectedIndex = 2
+        form.lbEmisoras.SelectedIndex = 3
         form.trackVol.Value = 30
         form.btnEscuchar.PerformClick()
 
