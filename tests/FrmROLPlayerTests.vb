@@ -73,7 +73,7 @@ Public Class FrmROLPlayerTests
 
     <Fact>
     Public Sub ListenPlaysTheFirstLineOfTheSelectedName()
-        ' The blank line, with no address, matches the empty selection's name.
+        ' The blank line's name is the empty selection's, but it has no address: nothing plays.
         Abrir("Uno!http://127.0.0.1:1/a", "", "Dos!http://127.0.0.1:1/b", "Uno!http://127.0.0.1:1/c")
         form.btnEscuchar.PerformClick()
         Assert.Equal("Seleccione emisora", form.Label1.Text)
