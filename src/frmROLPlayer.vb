@@ -84,12 +84,12 @@ Public Class frmROLPlayer
         Handles btnAgregar.Click
 
         Dim mensaje As String
-        Dim sntrada As String
+        Dim sEntrada As String
         mensaje = "Ingrese la nueva emisora con el siguiente formato: Nueva emisora!http://streaming.nuevaemisora.com/" ' Set prompt.
 
-        sntrada = InputBox(mensaje,"Nueva Emisora de radio")   ' Get user input.
+        sEntrada = InputBox(mensaje,"Nueva Emisora de radio")   ' Get user input.
         'Evalua si esta vacio o pulso cancelar
-        If Trim(sntrada) = "" then
+        If Trim(sEntrada) = "" then
             Exit Sub
         End If
         Dim srArchivo As New StreamReader(pathArchivo)
@@ -103,7 +103,7 @@ Public Class frmROLPlayer
         Dim swArchivo As New StreamWriter(pathArchivo)
 
         ' The new "name!address" entry goes on its own line after the existing text.
-        stTextoArchivo = stTextoArchivo & vbNewLine & sntrada
+        stTextoArchivo = stTextoArchivo & vbNewLine & sEntrada
         ' guarda la string nueva en el archivo de texto.
         swArchivo.Write(stTextoArchivo)
         swArchivo.Close
