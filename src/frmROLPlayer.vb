@@ -36,7 +36,7 @@ Public Class frmROLPlayer
             If Radio(0) = lbEmisoras.Text AndAlso UBound(Radio) > 0 Then
                 'Cargo el link de la emisora elegida
                 Label1.Text = Radio(0)
-                Label4.text = radio(1)
+                Label4.Text = Radio(1)
                 srArchivo.Close
                 bSelected = True
                 'La encontre y salgo...
@@ -65,7 +65,7 @@ Public Class frmROLPlayer
         End If
 
         ' The address comes from Label4, so SeleccionoRadio must run first to fill it.
-        wmpRadio.URL = Label4.Text.ToString
+        wmpRadio.URL = Label4.Text
 
         ' The timer starts before play so it catches the early open states.
         Timer2.Enabled = True
